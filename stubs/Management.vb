@@ -28,7 +28,7 @@ Namespace Global.System.Management
             End If
             Dim services As New ManagementObjectCollection
             For Each service In ServiceProcess.ServiceController.GetServices()
-                Dim key As RegistryKey = Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Services\" & service.ServiceName)
+                Dim key As RegistryKey = Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Services\" & service.ServiceName & "\")
                 services.Add(New ManagementObject From {{"Name", service.ServiceName}, {"DisplayName", service.DisplayName}, {"Description", key.GetValue("Description")}})
             Next
             Return services

@@ -27,13 +27,15 @@ Namespace Global.System.ServiceProcess
         Public Property DisplayName As String
 
         ''' <summary>
-        ''' One controller per Win32 service (Type 16 and above); drivers are left out. The keys
-        ''' stay open: under Mono, closing one would close the form's keys of the same path.
+        ''' One controller per Win32 service (Type 16 and above); drivers are left out. A service's key
+        ''' is opened by the path the form uses, trailing backslash included: under Mono only keys of
+        ''' the same path share their values. The keys stay open, since closing one would close the
+        ''' form's keys of that path.
         ''' </summary>
         Public Shared Function GetServices() As ServiceController()
             Dim services As New List(Of ServiceController)
             For Each name In Registry.LocalMachine.OpenSubKey(ServicesPath).GetSubKeyNames()
-                Dim key As RegistryKey = Registry.LocalMachine.OpenSubKey(ServicesPath & name)
+                Dim key As RegistryKey = Registry.LocalMachine.OpenSubKey(ServicesPath & name & "\")
                 If CInt(key.GetValue("Type", 0)) >= 16 Then
                     services.Add(New ServiceController With {.ServiceName = name, .DisplayName = CStr(key.GetValue("DisplayName", name))})
                 End If
@@ -52,7 +54,7 @@ Namespace Global.System.ServiceProcess
         End Function
 
         Private Function Key() As RegistryKey
-            Dim regkey As RegistryKey = Registry.LocalMachine.OpenSubKey(ServicesPath & ServiceName)
+            Dim regkey As RegistryKey = Registry.LocalMachine.OpenSubKey(ServicesPath & ServiceName & "\")
             If regkey Is Nothing Then Throw New InvalidOperationException("Service " & ServiceName & " was not found on computer '.'.")
             Return regkey
         End Function

@@ -12,7 +12,7 @@ Imports System.Threading
 ''' </summary>
 Friend Module Ui
     Public Const ServicesPath As String = "SYSTEM\CurrentControlSet\Services\"
-    Private ReadOnly SampleServices As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "stubs", "registry", "LocalMachine", "system", "currentcontrolset", "services")
+    Private ReadOnly SampleServices As String = Path.Combine(Path.GetDirectoryName(New Uri(GetType(Ui).Assembly.CodeBase).LocalPath), "..", "..", "..", "..", "stubs", "registry", "LocalMachine", "system", "currentcontrolset", "services")
 
     Private host As Control
     Private WithEvents poll As System.Windows.Forms.Timer
@@ -112,31 +112,38 @@ Friend Module Ui
     End Function
 
     Sub Close(main As Form, Optional answer As Action(Of Form) = Nothing)
-        Answering(Sub() If Not main.IsDisposed Then main.Close(), If(answer, Cancel))
+        Answering(Sub()
+                      main.Close()
+                      main.Dispose()
+                  End Sub, If(answer, Cancel))
     End Sub
 
     ''' <summary>
     ''' Puts the scratch registry back to the sample of stubs/: its values, and no other service keys.
     ''' </summary>
     Sub ResetRegistry()
+        ' Under Mono only keys of the same path share their values, so each key is written by the
+        ' path the form reads, trailing backslash included, and closed to reach the files.
         Dim services = Registry.LocalMachine.CreateSubKey(ServicesPath)
         Dim names = Directory.GetDirectories(SampleServices).Select(Function(d) Path.GetFileName(d)).ToList()
         For Each name In services.GetSubKeyNames().Except(names)
             services.DeleteSubKeyTree(name)
         Next
         For Each name In names
-            Dim key = services.CreateSubKey(name)
+            Dim key = Registry.LocalMachine.CreateSubKey(ServicesPath & name & "\")
             For Each value In XDocument.Load(Path.Combine(SampleServices, name, "values.xml")).Root.Elements()
                 key.SetValue(value.@name, If(value.@type = "int", CObj(CInt(value.Value)), value.Value))
             Next
+            key.Close()
         Next
     End Sub
 
     Sub AddService(name As String, type As Integer, start As Integer, Optional displayname As String = Nothing)
-        Dim key = Registry.LocalMachine.CreateSubKey(ServicesPath & name)
+        Dim key = Registry.LocalMachine.CreateSubKey(ServicesPath & name & "\")
         key.SetValue("Type", type)
         key.SetValue("Start", start)
         If displayname IsNot Nothing Then key.SetValue("DisplayName", displayname)
+        key.Close()
     End Sub
 
     ''' <summary>

@@ -622,7 +622,8 @@ Public Class Form_Services
     Private Sub FilterListview(ByVal filteredTextBox As TextBox, ByRef filteredListview As ListView, ByRef filteredServicesList As List(Of ListViewItem))
         If Not String.IsNullOrWhiteSpace(filteredTextBox.Text) Then
             If filteredListview.Items.Count > 0 Then
-                For Each item As ListViewItem In filteredListview.Items
+                ' Enumerates a copy, since items are removed from the listview in the loop.
+                For Each item As ListViewItem In filteredListview.Items.OfType(Of ListViewItem).ToList()
                     If Not item.Text.ToUpperInvariant().Contains(filteredTextBox.Text.ToUpperInvariant()) Then
                         filteredServicesList.Add(item)
                         filteredListview.Items.Remove(item)
@@ -1144,6 +1145,8 @@ Public Class Form_Services
                 End If
             Next
             reg.SetValue("LastKey", keyPath, RegistryValueKind.String)
+            ' Closing writes LastKey through before regedit reads it.
+            reg.Close()
             Process.Start("regedit")
         Catch
             MsgBox(Err.Description & vbNewLine & "Errorsource: Open_Registry()")

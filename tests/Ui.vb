@@ -32,6 +32,7 @@ Friend Module Ui
         Dim ready As New ManualResetEvent(False)
         Dim made_host As Control = Nothing, made_poll As System.Windows.Forms.Timer = Nothing
         Dim ui_thread As New Thread(Sub()
+                                        Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
                                         made_host = New Control()
                                         made_host.Handle.ToString()
                                         made_poll = New System.Windows.Forms.Timer With {.Interval = 50, .Enabled = True}
@@ -115,6 +116,8 @@ Friend Module Ui
         Answering(Sub()
                       main.Close()
                       main.Dispose()
+                      ' The next start makes its forms anew, as a new process would.
+                      Global.ServicesSuite.My.MyProject.Forms.Form_FontSettings = Nothing
                   End Sub, If(answer, Cancel))
     End Sub
 

@@ -24,11 +24,18 @@ Public Class ViewJobsTests
         main = Ui.Open(fresh:=False)
     End Sub
 
+    ''' <summary>
+    ''' Ticks or unticks "show running processes" as a click does.
+    ''' </summary>
+    Private Sub ShowRunning(show As Boolean)
+        main.CheckBox_Running.Checked = show
+        Ui.Raise(main.CheckBox_Running, "OnMouseClick", Ui.Mouse(MouseButtons.Left))
+    End Sub
+
     <Fact>
     Public Sub Running_services_are_coloured_and_the_choice_comes_back_at_the_next_start()
         Ui.Run(Sub()
-                   main.CheckBox_Running.Checked = True
-                   Ui.Raise(main.CheckBox_Running, "OnMouseClick", Ui.Mouse(MouseButtons.Left))
+                   ShowRunning(True)
                    Assert.Equal(Color.Green, Ui.Item(main.ListView_auto, "DHCP Client").ForeColor)
                    Assert.NotEqual(Color.Green, Ui.Item(main.ListView_manual, "Windows Search").ForeColor)
                End Sub)
@@ -36,8 +43,7 @@ Public Class ViewJobsTests
         Ui.Run(Sub()
                    Assert.True(main.CheckBox_Running.Checked)
                    Assert.Equal(Color.Green, Ui.Item(main.ListView_auto, "DHCP Client").ForeColor)
-                   main.CheckBox_Running.Checked = False
-                   Ui.Raise(main.CheckBox_Running, "OnMouseClick", Ui.Mouse(MouseButtons.Left))
+                   ShowRunning(False)
                    Assert.Equal(Color.Black, Ui.Item(main.ListView_auto, "DHCP Client").ForeColor)
                End Sub)
         Restart()
@@ -152,8 +158,7 @@ Public Class ViewJobsTests
     <Fact>
     Public Sub Start_and_stop_follow_the_service_and_change_its_state()
         Ui.Run(Sub()
-                   main.CheckBox_Running.Checked = True
-                   Ui.Raise(main.CheckBox_Running, "OnMouseClick", Ui.Mouse(MouseButtons.Left))
+                   ShowRunning(True)
                    Ui.Press(main.ListView_disabled, MouseButtons.Right, "Fax")
                    Assert.Equal({False, False}, {main.ToolStripMenuItem_Start.Enabled, main.ToolStripMenuItem_Stop.Enabled})
                    Ui.Press(main.ListView_auto, MouseButtons.Right, "DHCP Client")

@@ -1,8 +1,6 @@
 ' Stand-in for WMI, which this machine lacks; compiled into the program only where the build is
 ' not on Windows. It answers "SELECT * FROM Win32_Service" from the services of the service
 ' control manager's stand-in and refuses any other query.
-Imports Microsoft.Win32
-
 Namespace Global.System.Management
 
     Public Class ObjectQuery
@@ -28,8 +26,7 @@ Namespace Global.System.Management
             End If
             Dim services As New ManagementObjectCollection
             For Each service In ServiceProcess.ServiceController.GetServices()
-                Dim key As RegistryKey = Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Services\" & service.ServiceName & "\")
-                services.Add(New ManagementObject From {{"Name", service.ServiceName}, {"DisplayName", service.DisplayName}, {"Description", key.GetValue("Description")}})
+                services.Add(New ManagementObject From {{"Name", service.ServiceName}, {"DisplayName", service.DisplayName}, {"Description", service.Key().GetValue("Description")}})
             Next
             Return services
         End Function

@@ -53,7 +53,7 @@ Namespace Global.System.ServiceProcess
             Return running_services
         End Function
 
-        Private Function Key() As RegistryKey
+        Friend Function Key() As RegistryKey
             Dim regkey As RegistryKey = Registry.LocalMachine.OpenSubKey(ServicesPath & ServiceName & "\")
             If regkey Is Nothing Then Throw New InvalidOperationException("Service " & ServiceName & " was not found on computer '.'.")
             Return regkey

@@ -174,6 +174,7 @@ Public Class Form_Services
             ' skipped and counted nowhere.
             If regkey IsNot Nothing AndAlso CInt(regkey.GetValue("Start")) <> service.startparam Then
                 Try
+                    regkey.Close()
                     regkey = Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Services\" & service.subkeyname & "\", True)
                     ' A service counts as changed once its key opens for writing, before the value
                     ' is written. A write that then fails is counted in x as well.
@@ -189,6 +190,8 @@ Public Class Form_Services
                     ' the user can right-click it and jump to the key.
                     SetListViewItemColors(service, Drawing.Color.Red)
                 End Try
+                regkey.Close()
+            ElseIf regkey IsNot Nothing Then
                 regkey.Close()
             End If
         Next
@@ -430,6 +433,7 @@ Public Class Form_Services
                         ListView_disabled.Items.Add(svc.displayname)
                 End Select
             Next
+            regs.Close()
         Catch ex As Exception
             ' Any exception ends the whole read and leaves a partially filled list.
             MsgBox(Err.Description, MsgBoxStyle.Critical)
@@ -456,15 +460,15 @@ Public Class Form_Services
                 Try
                     ' An existing file is overwritten. Cancelling the dialog writes nothing and
                     ' leaves the label unchanged.
-                    Dim writer As New System.IO.StreamWriter(.FileName)
-                    Dim xserial As New Xml.Serialization.XmlSerializer(GetType(System.Collections.Generic.List(Of ClsService)))
-                    xserial.Serialize(writer, list)
-                    If Me.current_lang = "de" Then
-                        Label_Description.Text = CStr(list.Count) & " Dienst(e) erfolgreich exportiert!"
-                    Else
-                        Label_Description.Text = CStr(list.Count) & " Service(s) successfully exported!"
-                    End If
-                    writer.Close()
+                    Using writer As New System.IO.StreamWriter(.FileName)
+                        Dim xserial As New Xml.Serialization.XmlSerializer(GetType(System.Collections.Generic.List(Of ClsService)))
+                        xserial.Serialize(writer, list)
+                        If Me.current_lang = "de" Then
+                            Label_Description.Text = CStr(list.Count) & " Dienst(e) erfolgreich exportiert!"
+                        Else
+                            Label_Description.Text = CStr(list.Count) & " Service(s) successfully exported!"
+                        End If
+                    End Using
                 Catch
                     MsgBox(Err.Description & vbNewLine & "Errorsource: xml_save()")
                 End Try
@@ -493,17 +497,17 @@ Public Class Form_Services
             .InitialDirectory = Application.StartupPath
             If .ShowDialog = DialogResult.OK Then
                 Try
-                    Dim reader As New System.IO.StreamReader(.FileName)
-                    Dim xserial As New Xml.Serialization.XmlSerializer(GetType(System.Collections.Generic.List(Of ClsService)))
-                    ' Replaces the list object itself, which is why services_list_import is not
-                    ' ReadOnly.
-                    Me.services_list_import = CType(xserial.Deserialize(reader), System.Collections.Generic.List(Of ClsService))
-                    If Me.current_lang = "de" Then
-                        Label_Description.Text = CStr(Me.services_list_import.Count) & " Dienst(e) erfolgreich importiert. Drücken Sie zum speichern bitte den speichern Button!"
-                    Else
-                        Label_Description.Text = CStr(Me.services_list_import.Count) & " Service(s) successfully imported. Press accept changes Button to write into Registry!"
-                    End If
-                    reader.Dispose()
+                    Using reader As New System.IO.StreamReader(.FileName)
+                        Dim xserial As New Xml.Serialization.XmlSerializer(GetType(System.Collections.Generic.List(Of ClsService)))
+                        ' Replaces the list object itself, which is why services_list_import is not
+                        ' ReadOnly.
+                        Me.services_list_import = CType(xserial.Deserialize(reader), System.Collections.Generic.List(Of ClsService))
+                        If Me.current_lang = "de" Then
+                            Label_Description.Text = CStr(Me.services_list_import.Count) & " Dienst(e) erfolgreich importiert. Drücken Sie zum speichern bitte den speichern Button!"
+                        Else
+                            Label_Description.Text = CStr(Me.services_list_import.Count) & " Service(s) successfully imported. Press accept changes Button to write into Registry!"
+                        End If
+                    End Using
                     ' From here on the listviews show the imported start types, not the registry
                     ' state. Start values other than 2, 3 and 4 are not shown.
                     Fill_ListView_from_XML()
@@ -524,6 +528,8 @@ Public Class Form_Services
     ''' <remarks></remarks>
     Private Sub Fill_ListView_from_XML()
         ClearListViews()
+        ' The filter's hidden items belong to the old lists; they are dropped and the boxes cleared.
+        ClearFilterListsAndControls()
         Dim auto As Integer = 0
         Dim manual As Integer = 0
         Dim disabled As Integer = 0
@@ -1131,8 +1137,8 @@ Public Class Form_Services
         Try
             Dim reg As RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Applets\RegEdit", True)
             If reg Is Nothing Then
-                ' CreateSubKey's result is not kept; the key is reopened for writing below.
-                Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\Applets\RegEdit")
+                ' CreateSubKey's result is closed; the key is reopened for writing below.
+                Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\Applets\RegEdit").Close()
                 reg = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Applets\RegEdit", True)
             End If
             ' Only the first process named regedit is ended. Ending it before writing LastKey

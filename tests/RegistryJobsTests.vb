@@ -115,7 +115,12 @@ Public Class RegistryJobsTests
                 New ClsService With {.subkeyname = "gone", .startparam = 3}}
             Call New XmlSerializer(GetType(List(Of ClsService))).Serialize(writer, services)
         End Using
+        Ui.Run(Sub()
+                   main.ToolStripMenuItem_Filter.PerformClick()
+                   main.TextBox_FilterAutomatic.Text = "HOST"
+               End Sub)
         Ui.Answering(Sub() main.ToolStripMenuItem_Import.PerformClick(), Ui.FileName(file))
+        Ui.Run(Sub() main.Button_ResetFilter_Auto.PerformClick())
         Assert.Equal({"Background Intelligent Transfer Service"}, Ui.Names(main.ListView_auto))
         Assert.Equal({"DHCP Client"}, Ui.Names(main.ListView_disabled))
         Assert.Empty(Ui.Names(main.ListView_manual))

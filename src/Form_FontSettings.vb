@@ -40,10 +40,10 @@ Public Class Form_FontSettings
         End If
 
         ' Only ListViews that are direct children of TLP_Main are updated.
-        For Each FontSizeListView As Control In Form_Services.TLP_Main.Controls
-            If TypeOf FontSizeListView Is ListView Then
+        For Each ctl As Control In Form_Services.TLP_Main.Controls
+            If TypeOf ctl Is ListView Then
 
-                Dim LV As ListView = CType(FontSizeListView, ListView)
+                Dim LV As ListView = CType(ctl, ListView)
                 ' A new Font is created only when the size or boldness actually differs.
                 If LV.Font.Size <> System.Convert.ToSingle(FontSizeNumericUpDown.Value) OrElse LV.Font.Bold <> bFontIsBold Then
 

@@ -37,7 +37,7 @@ Public Class Form_Services
     Private ReadOnly services_list_removed_disabled As New List(Of ListViewItem)
     Private ReadOnly wmi_service_list As New List(Of Wmi_service_struct)
 
-    Private scServices_dll() As ServiceController
+    Private scServices() As ServiceController
     ''' <summary>
     ''' "a", "m" or "d" for the list last pressed. It is Nothing until the first mouse press.
     ''' </summary>
@@ -94,7 +94,7 @@ Public Class Form_Services
         ' Only running services are touched. Items are matched by exact display name, and the
         ' first list holding the name wins.
         Dim c As System.Drawing.Color = If(show, Drawing.Color.Green, Drawing.Color.Black)
-        For Each svc As System.ServiceProcess.ServiceController In scServices_dll
+        For Each svc As System.ServiceProcess.ServiceController In scServices
             Dim item_exists As Boolean = False
             Dim svc_displayname As String = svc.DisplayName
             If svc.Status = ServiceControllerStatus.Running Then
@@ -166,7 +166,7 @@ Public Class Form_Services
     ''' <remarks></remarks>
     Private Sub Update_Services(ByVal svc_list As List(Of ClsService))
         Dim regkey As RegistryKey
-        Dim x As Integer = 0
+        Dim iFailed As Integer = 0
         Dim iChanged As Integer = 0
         For Each service In svc_list
             regkey = Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Services\" & service.subkeyname & "\", False)
@@ -177,7 +177,7 @@ Public Class Form_Services
                     regkey.Close()
                     regkey = Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Services\" & service.subkeyname & "\", True)
                     ' A service counts as changed once its key opens for writing, before the value
-                    ' is written. A write that then fails is counted in x as well.
+                    ' is written. A write that then fails is counted in iFailed as well.
                     iChanged += 1
                 Catch
                 End Try
@@ -185,7 +185,7 @@ Public Class Form_Services
                     ' An Integer value is stored as REG_DWORD.
                     regkey.SetValue("Start", service.startparam)
                 Catch
-                    x += 1
+                    iFailed += 1
                     ' Marks the failed entry red in whichever listview shows its display name, so
                     ' the user can right-click it and jump to the key.
                     SetListViewItemColors(service, Drawing.Color.Red)
@@ -200,14 +200,14 @@ Public Class Form_Services
         If Me.current_lang = "de" Then
             If iChanged > 0 Then MsgBox(CStr(iChanged) & " Dienst(e) wurde(n) erfolgreich abgeändert!", MsgBoxStyle.Information)
             Me.Label_Description.Text = CStr(iChanged) & " Dienst(e) wurde(n) erfolgreich abgeändert!"
-            If x > 0 Then MsgBox(CStr(x) & " Dienst(e) konnte(n) nicht gespeichert werden, da die Zugriffsberechtigungen nicht ausreichen!" & vbNewLine & "Sie können per Rechtsklick auf einen rot markierten Dienst direkt zur Registry springen und die Zugriffsrechte ändern!", MsgBoxStyle.Information)
-            If iChanged = 0 AndAlso x = 0 Then MsgBox("Es wurden keine Dienste geändert!", MsgBoxStyle.Information)
+            If iFailed > 0 Then MsgBox(CStr(iFailed) & " Dienst(e) konnte(n) nicht gespeichert werden, da die Zugriffsberechtigungen nicht ausreichen!" & vbNewLine & "Sie können per Rechtsklick auf einen rot markierten Dienst direkt zur Registry springen und die Zugriffsrechte ändern!", MsgBoxStyle.Information)
+            If iChanged = 0 AndAlso iFailed = 0 Then MsgBox("Es wurden keine Dienste geändert!", MsgBoxStyle.Information)
             Return
         End If
         If iChanged > 0 Then MsgBox(CStr(iChanged) & " Service(s) changed successfully!", MsgBoxStyle.Information)
         Me.Label_Description.Text = CStr(iChanged) & " Service(s) changed successfully!"
-        If x > 0 Then MsgBox(CStr(x) & " Service(s) couldn't be altered, Security Access Level too low!" & vbNewLine & "You can rightclick on a red marked Service to jump directly to the Registrykey and change Access Rights!", MsgBoxStyle.Information)
-        If iChanged = 0 AndAlso x = 0 Then MsgBox("No services changed!", MsgBoxStyle.Information)
+        If iFailed > 0 Then MsgBox(CStr(iFailed) & " Service(s) couldn't be altered, Security Access Level too low!" & vbNewLine & "You can rightclick on a red marked Service to jump directly to the Registrykey and change Access Rights!", MsgBoxStyle.Information)
+        If iChanged = 0 AndAlso iFailed = 0 Then MsgBox("No services changed!", MsgBoxStyle.Information)
     End Sub
 
     ''' <summary>
@@ -229,7 +229,7 @@ Public Class Form_Services
                     service.subkeyname = c_service.subkeyname
                     ' If no controller's ServiceName equals the subkey name, displayname stays
                     ' Nothing.
-                    For Each svc As ServiceController In scServices_dll
+                    For Each svc As ServiceController In scServices
                         If service.subkeyname = svc.ServiceName Then
                             service.displayname = svc.DisplayName
                             Exit For
@@ -289,13 +289,13 @@ Public Class Form_Services
             displayname = ListView_disabled.SelectedItems(0).Text
         End If
         Try
-            For Each service As ServiceController In Me.scServices_dll
+            For Each service As ServiceController In Me.scServices
                 If service.DisplayName.Equals(displayname) Then
-                    Dim svc_list As ClsService = Me.services_list_current.Where(Function(x) x.displayname.Equals(displayname)).FirstOrDefault()
+                    Dim c_service As ClsService = Me.services_list_current.Where(Function(x) x.displayname.Equals(displayname)).FirstOrDefault()
                     ' Start type 4 disables both menu items whatever the status. The start type
                     ' comes from the registry list, so a pending drag is not reflected. Pending or
                     ' paused states leave both items as they were.
-                    If svc_list IsNot Nothing AndAlso svc_list.startparam = 4 Then
+                    If c_service IsNot Nothing AndAlso c_service.startparam = 4 Then
                         Me.ToolStripMenuItem_Start.Enabled = False
                         Me.ToolStripMenuItem_Stop.Enabled = False
                     ElseIf service.Status = ServiceControllerStatus.Running Then
@@ -330,7 +330,7 @@ Public Class Form_Services
             Dim displayname As String = String.Empty
             ' Refreshes the controller snapshot that the display-name lookups elsewhere in this
             ' form rely on.
-            Me.scServices_dll = ServiceController.GetServices()
+            Me.scServices = ServiceController.GetServices()
             For Each sz In regs.GetSubKeyNames()
                 Try
                     regkey = Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Services\" & sz & "\", False)
@@ -366,7 +366,7 @@ Public Class Form_Services
                     svc.description = CStr(regkey.GetValue("Description"))
                 End If
                 If svc.displayname IsNot Nothing AndAlso svc.displayname.StartsWith("@") Then
-                    For Each _service As System.ServiceProcess.ServiceController In Me.scServices_dll
+                    For Each _service As System.ServiceProcess.ServiceController In Me.scServices
                         ' Compares the part of the service name before the first underscore, so an
                         ' instance named "Foo_1a2b" resolves subkey "Foo". The ElseIf catches
                         ' subkey names that themselves contain an underscore, whose leading part
@@ -380,21 +380,21 @@ Public Class Form_Services
                             Exit For
                         End If
                     Next
-                    For Each __service As Wmi_service_struct In wmi_service_list
-                        Dim _substitute_servicename As String = __service.name.Split("_"c)(0)
-                        If _substitute_servicename.Equals(svc.displayname) OrElse __service.name.Equals(svc.displayname) OrElse __service.displayName.Equals(svc.displayname) OrElse svc.displayname.StartsWith(__service.name) Then
+                    For Each wmi_service As Wmi_service_struct In wmi_service_list
+                        Dim _substitute_servicename As String = wmi_service.name.Split("_"c)(0)
+                        If _substitute_servicename.Equals(svc.displayname) OrElse wmi_service.name.Equals(svc.displayname) OrElse wmi_service.displayName.Equals(svc.displayname) OrElse svc.displayname.StartsWith(wmi_service.name) Then
                             If Not String.IsNullOrWhiteSpace(svc.description) AndAlso Not svc.description.StartsWith("@") Then Exit For
-                            svc.description = __service.description
+                            svc.description = wmi_service.description
                             Exit For
                         End If
                     Next
                 End If
                 ' if Descriptionstring = numeric try to find correct description using wmi
                 If svc.description IsNot Nothing AndAlso svc.description.StartsWith("@") Then
-                    For Each _service As Wmi_service_struct In wmi_service_list
-                        Dim _substitute_servicename As String = _service.name.Split("_"c)(0)
-                        If _substitute_servicename.Equals(svc.displayname) OrElse _service.name.Equals(svc.displayname) OrElse _service.displayName.Equals(svc.displayname) OrElse svc.displayname.StartsWith(_service.name) Then
-                            svc.description = _service.description
+                    For Each wmi_service As Wmi_service_struct In wmi_service_list
+                        Dim _substitute_servicename As String = wmi_service.name.Split("_"c)(0)
+                        If _substitute_servicename.Equals(svc.displayname) OrElse wmi_service.name.Equals(svc.displayname) OrElse wmi_service.displayName.Equals(svc.displayname) OrElse svc.displayname.StartsWith(wmi_service.name) Then
+                            svc.description = wmi_service.description
                             Exit For
                         End If
                     Next
@@ -542,11 +542,11 @@ Public Class Form_Services
                 Continue For
             End If
             regkey.Close()
-            For Each sz As ServiceController In scServices_dll
-                If sz.ServiceName.StartsWith(svc.subkeyname) Then
+            For Each sc As ServiceController In scServices
+                If sc.ServiceName.StartsWith(svc.subkeyname) Then
                     ' Overwrites the imported display name with the local one. Lookups by listview
                     ' text then find the entry in services_list_import.
-                    svc.displayname = sz.DisplayName
+                    svc.displayname = sc.DisplayName
                     Exit For
                 End If
             Next
@@ -1143,8 +1143,8 @@ Public Class Form_Services
             End If
             ' Only the first process named regedit is ended. Ending it before writing LastKey
             ' keeps a running instance from overwriting that value when it exits.
-            Dim key As Process() = Process.GetProcesses
-            For Each p As Process In key
+            Dim processes As Process() = Process.GetProcesses
+            For Each p As Process In processes
                 If p.ProcessName = "regedit" Then
                     p.Kill()
                     Exit For
@@ -1310,8 +1310,8 @@ Public Class Form_Services
         Dim wmi_item As New Wmi_service_struct
         Me.wmi_service_list.Clear()
         Dim Service As ManagementObject
-        Dim mgmtScope As New ObjectQuery("SELECT * FROM Win32_Service")
-        Dim mgmtSearcher As New ManagementObjectSearcher(mgmtScope)
+        Dim mgmtQuery As New ObjectQuery("SELECT * FROM Win32_Service")
+        Dim mgmtSearcher As New ManagementObjectSearcher(mgmtQuery)
         Dim Services As ManagementObjectCollection = mgmtSearcher.Get()
         For Each Service In Services
             wmi_item.displayName = CStr(Service("DisplayName"))

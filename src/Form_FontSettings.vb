@@ -47,19 +47,18 @@ Public Class Form_FontSettings
                 ' A new Font is created only when the size or boldness actually differs.
                 If LV.Font.Size <> System.Convert.ToSingle(FontSizeNumericUpDown.Value) OrElse LV.Font.Bold <> bFontIsBold Then
 
-                    LV.Font = New Font("Microsoft Sans Serif", System.Convert.ToSingle(FontSizeNumericUpDown.Value), CType(If(bFontIsBold, System.Drawing.FontStyle.Bold, System.Drawing.FontStyle.Regular), System.Drawing.FontStyle))
+                    LV.Font = New Font("Microsoft Sans Serif", System.Convert.ToSingle(FontSizeNumericUpDown.Value), If(bFontIsBold, System.Drawing.FontStyle.Bold, System.Drawing.FontStyle.Regular))
 
                 End If
-                LV = Nothing
 
             End If
         Next
 
-        Form_Services.Label_auto.Font = New Font("Microsoft Sans Serif", System.Convert.ToSingle(FontSizeNumericUpDown.Value), CType(If(bFontIsBold, System.Drawing.FontStyle.Bold, System.Drawing.FontStyle.Regular), System.Drawing.FontStyle))
-        Form_Services.Label_manual.Font = New Font("Microsoft Sans Serif", System.Convert.ToSingle(FontSizeNumericUpDown.Value), CType(If(bFontIsBold, System.Drawing.FontStyle.Bold, System.Drawing.FontStyle.Regular), System.Drawing.FontStyle))
-        Form_Services.Label_disabled.Font = New Font("Microsoft Sans Serif", System.Convert.ToSingle(FontSizeNumericUpDown.Value), CType(If(bFontIsBold, System.Drawing.FontStyle.Bold, System.Drawing.FontStyle.Regular), System.Drawing.FontStyle))
-        Form_Services.Label_Description.Font = New Font("Microsoft Sans Serif", System.Convert.ToSingle(FontSizeNumericUpDown.Value), CType(If(bFontIsBold, System.Drawing.FontStyle.Bold, System.Drawing.FontStyle.Regular), System.Drawing.FontStyle))
-        Form_Services.CheckBox_Running.Font = New Font("Microsoft Sans Serif", System.Convert.ToSingle(FontSizeNumericUpDown.Value), CType(If(bFontIsBold, System.Drawing.FontStyle.Bold, System.Drawing.FontStyle.Regular), System.Drawing.FontStyle))
+        Form_Services.Label_auto.Font = New Font("Microsoft Sans Serif", System.Convert.ToSingle(FontSizeNumericUpDown.Value), If(bFontIsBold, System.Drawing.FontStyle.Bold, System.Drawing.FontStyle.Regular))
+        Form_Services.Label_manual.Font = New Font("Microsoft Sans Serif", System.Convert.ToSingle(FontSizeNumericUpDown.Value), If(bFontIsBold, System.Drawing.FontStyle.Bold, System.Drawing.FontStyle.Regular))
+        Form_Services.Label_disabled.Font = New Font("Microsoft Sans Serif", System.Convert.ToSingle(FontSizeNumericUpDown.Value), If(bFontIsBold, System.Drawing.FontStyle.Bold, System.Drawing.FontStyle.Regular))
+        Form_Services.Label_Description.Font = New Font("Microsoft Sans Serif", System.Convert.ToSingle(FontSizeNumericUpDown.Value), If(bFontIsBold, System.Drawing.FontStyle.Bold, System.Drawing.FontStyle.Regular))
+        Form_Services.CheckBox_Running.Font = New Font("Microsoft Sans Serif", System.Convert.ToSingle(FontSizeNumericUpDown.Value), If(bFontIsBold, System.Drawing.FontStyle.Bold, System.Drawing.FontStyle.Regular))
         ' Runs after the fonts change, so the column widths are measured with the new size.
         Form_Services.AutoResizeColumheader()
 

@@ -323,9 +323,6 @@ Public Class Form_Services
             Me.services_list_current.Clear()
             Dim regs As RegistryKey = Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Services", False)
             Dim regkey As RegistryKey
-            Dim auto As Integer = 0
-            Dim manual As Integer = 0
-            Dim disabled As Integer = 0
             Dim idx As Integer = 0
             Dim displayname As String = String.Empty
             ' Refreshes the controller snapshot that the display-name lookups elsewhere in this
@@ -423,13 +420,10 @@ Public Class Form_Services
             For Each svc In Me.services_list_current
                 Select Case svc.startparam
                     Case 2
-                        auto += 1
                         ListView_auto.Items.Add(svc.displayname)
                     Case 3
-                        manual += 1
                         ListView_manual.Items.Add(svc.displayname)
                     Case 4
-                        disabled += 1
                         ListView_disabled.Items.Add(svc.displayname)
                 End Select
             Next
@@ -530,9 +524,6 @@ Public Class Form_Services
         ClearListViews()
         ' The filter's hidden items belong to the old lists; they are dropped and the boxes cleared.
         ClearFilterListsAndControls()
-        Dim auto As Integer = 0
-        Dim manual As Integer = 0
-        Dim disabled As Integer = 0
         Dim regkey As RegistryKey
         For Each svc In Me.services_list_import
             regkey = Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Services\" & svc.subkeyname & "\", False)
@@ -552,13 +543,10 @@ Public Class Form_Services
             Next
             Select Case svc.startparam
                 Case 2
-                    auto += 1
                     ListView_auto.Items.Add(svc.displayname)
                 Case 3
-                    manual += 1
                     ListView_manual.Items.Add(svc.displayname)
                 Case 4
-                    disabled += 1
                     ListView_disabled.Items.Add(svc.displayname)
             End Select
         Next
@@ -967,22 +955,21 @@ Public Class Form_Services
         Dim oItemToRemove As ListViewItem
         ' The source list is the one last pressed. A drop from this list onto itself has no branch
         ' and does nothing.
-        Dim moveitem() As ListViewItem = CType(e.Data.GetData("System.Windows.Forms.ListViewItem()"), ListViewItem()), i As Integer = 0
+        Dim moveitem() As ListViewItem = CType(e.Data.GetData("System.Windows.Forms.ListViewItem()"), ListViewItem())
         For Each oItemToRemove In moveitem
             If Me.lv_start_drag = "m" Then
                 ' Adds a new item by text. Its background marks the list it came from: light blue
                 ' for manual, misty rose for disabled, light green for automatic.
-                CType(sender.Items.Add(moveitem(i).Text), ListViewItem).BackColor = Drawing.Color.LightBlue
+                CType(sender.Items.Add(oItemToRemove.Text), ListViewItem).BackColor = Drawing.Color.LightBlue
                 ' Each pass removes the first item still selected in the source. Removing an item
                 ' also drops it from SelectedItems, so n passes remove the n dragged items.
                 Me.ListView_manual.Items.Remove(Me.ListView_manual.SelectedItems(0))
                 Me.Create_ChangedServices_List(oItemToRemove.Text, 2)
             ElseIf Me.lv_start_drag = "d" Then
-                CType(sender.Items.Add(moveitem(i).Text), ListViewItem).BackColor = Drawing.Color.MistyRose
+                CType(sender.Items.Add(oItemToRemove.Text), ListViewItem).BackColor = Drawing.Color.MistyRose
                 Me.ListView_disabled.Items.Remove(Me.ListView_disabled.SelectedItems(0))
                 Me.Create_ChangedServices_List(oItemToRemove.Text, 2)
             End If
-            i += 1
         Next
     End Sub
 
@@ -1001,19 +988,18 @@ Public Class Form_Services
 
     Private Sub ListView_manual_DragDrop(ByVal sender As Object, ByVal e As DragEventArgs) Handles ListView_manual.DragDrop
         Dim oItemToRemove As ListViewItem
-        Dim moveitem() As ListViewItem = CType(e.Data.GetData("System.Windows.Forms.ListViewItem()"), ListViewItem()), i As Integer = 0
+        Dim moveitem() As ListViewItem = CType(e.Data.GetData("System.Windows.Forms.ListViewItem()"), ListViewItem())
 
         For Each oItemToRemove In moveitem
             If Me.lv_start_drag = "a" Then
-                CType(sender.Items.Add(moveitem(i).Text), ListViewItem).BackColor = Drawing.Color.LightGreen
+                CType(sender.Items.Add(oItemToRemove.Text), ListViewItem).BackColor = Drawing.Color.LightGreen
                 Me.ListView_auto.Items.Remove(Me.ListView_auto.SelectedItems(0))
                 Me.Create_ChangedServices_List(oItemToRemove.Text, 3)
             ElseIf Me.lv_start_drag = "d" Then
-                CType(sender.Items.Add(moveitem(i).Text), ListViewItem).BackColor = Drawing.Color.MistyRose
+                CType(sender.Items.Add(oItemToRemove.Text), ListViewItem).BackColor = Drawing.Color.MistyRose
                 Me.ListView_disabled.Items.Remove(Me.ListView_disabled.SelectedItems(0))
                 Me.Create_ChangedServices_List(oItemToRemove.Text, 3)
             End If
-            i += 1
         Next
     End Sub
 
@@ -1064,19 +1050,18 @@ Public Class Form_Services
 
     Private Sub ListView_deactivated_DragDrop(ByVal sender As Object, ByVal e As DragEventArgs) Handles ListView_disabled.DragDrop
         Dim oItemToRemove As ListViewItem
-        Dim moveitem() As ListViewItem = CType(e.Data.GetData("System.Windows.Forms.ListViewItem()"), ListViewItem()), i As Integer = 0
+        Dim moveitem() As ListViewItem = CType(e.Data.GetData("System.Windows.Forms.ListViewItem()"), ListViewItem())
 
         For Each oItemToRemove In moveitem
             If Me.lv_start_drag = "a" Then
-                CType(sender.Items.Add(moveitem(i).Text), ListViewItem).BackColor = Drawing.Color.LightGreen
+                CType(sender.Items.Add(oItemToRemove.Text), ListViewItem).BackColor = Drawing.Color.LightGreen
                 Me.ListView_auto.Items.Remove(Me.ListView_auto.SelectedItems(0))
                 Me.Create_ChangedServices_List(oItemToRemove.Text, 4)
             ElseIf Me.lv_start_drag = "m" Then
-                CType(sender.Items.Add(moveitem(i).Text), ListViewItem).BackColor = Drawing.Color.LightBlue
+                CType(sender.Items.Add(oItemToRemove.Text), ListViewItem).BackColor = Drawing.Color.LightBlue
                 Me.ListView_manual.Items.Remove(Me.ListView_manual.SelectedItems(0))
                 Me.Create_ChangedServices_List(oItemToRemove.Text, 4)
             End If
-            i += 1
         Next
     End Sub
 
@@ -1109,7 +1094,7 @@ Public Class Form_Services
     Private Sub ListView_auto_MouseLeave(ByVal sender As Object, ByVal e As EventArgs) Handles ListView_auto.MouseLeave, ListView_manual.MouseLeave, ListView_disabled.MouseLeave
         Dim principal As New WindowsPrincipal(WindowsIdentity.GetCurrent())
         ' The role check yields "Ja"/"Nein"; the English text maps that to Yes/No.
-        Dim bAdmin As String = If(principal.IsInRole(WindowsBuiltInRole.Administrator) = True, "Ja", "Nein")
+        Dim bAdmin As String = If(principal.IsInRole(WindowsBuiltInRole.Administrator), "Ja", "Nein")
         If Me.current_lang = "de" Then
             Me.ToolStripStatusLabel1.Text = "ist Administrator : " & bAdmin
         Else
@@ -1269,7 +1254,7 @@ Public Class Form_Services
             Me.Text = "Dienste"
             Dim principal As New WindowsPrincipal(WindowsIdentity.GetCurrent())
             Dim bAdmin As String = If(principal.IsInRole(WindowsBuiltInRole.Administrator), "Ja", "Nein")
-            Me.ToolStripStatusLabel1.Text = "ist Administrator : " & If(bAdmin = "Ja", "Ja", "Nein")
+            Me.ToolStripStatusLabel1.Text = "ist Administrator : " & bAdmin
             Label_auto.Text = "automatisch"
             Label_manual.Text = "manuell"
             Label_disabled.Text = "deaktiviert"

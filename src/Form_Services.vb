@@ -405,11 +405,11 @@ Public Class Form_Services
                 ' differs from its subkey name. For example, subkey "Foo_1a2b" with display name
                 ' "Foo_1a2b" is kept, subkey "Bar" with display name "Bar_x" is dropped, and
                 ' display name "Bar" is kept. idx counts only the services that are kept.
-                Dim reg_match_is_true As Boolean = (svc.displayname.Contains("_") AndAlso Not svc.displayname.Equals(svc.subkeyname))
+                Dim is_dropped As Boolean = (svc.displayname.Contains("_") AndAlso Not svc.displayname.Equals(svc.subkeyname))
                 If svc.displayname.Contains("_") AndAlso svc.displayname.Equals(svc.subkeyname) Then
                     Me.services_list_current.Add(svc)
                     idx += 1
-                ElseIf Not reg_match_is_true Then
+                ElseIf Not is_dropped Then
                     Me.services_list_current.Add(svc)
                     idx += 1
                 End If

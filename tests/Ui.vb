@@ -32,11 +32,15 @@ Friend Module Ui
         Dim ready As New ManualResetEvent(False)
         Dim made_host As Control = Nothing, made_poll As System.Windows.Forms.Timer = Nothing
         Dim ui_thread As New Thread(Sub()
-                                        Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
-                                        made_host = New Control()
-                                        made_host.Handle.ToString()
-                                        made_poll = New System.Windows.Forms.Timer With {.Interval = 50, .Enabled = True}
-                                        ready.Set()
+                                        ' Without a display the thread fails: the tests then fail, not wait.
+                                        Try
+                                            Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+                                            made_host = New Control()
+                                            made_host.Handle.ToString()
+                                            made_poll = New System.Windows.Forms.Timer With {.Interval = 50, .Enabled = True}
+                                        Finally
+                                            ready.Set()
+                                        End Try
                                         Application.Run()
                                     End Sub)
         ui_thread.SetApartmentState(ApartmentState.STA)
